@@ -176,6 +176,8 @@ Public Class XmlFx
         Me.xmlFic = xmlFic
 
         'Chama Execução
+        ' Set before the thread starts, so a caller polling XsdValExe sees the run at once.
+        _XsdValExe = True
         If [async] Then ThreadPool.QueueUserWorkItem(AddressOf XmlLerVal) Else XmlLerVal()
         Return True
 
@@ -198,33 +200,27 @@ Public Class XmlFx
         usaInv = False : cntInv = 0
 
         Dim nlb As Integer = 0
-        _XsdValExe = True
 
         'Load Schema
-        Dim xsdSchemaCache As XmlSchemaCollection = New XmlSchemaCollection
+        ' External resources referenced by the document are not resolved.
+        Dim xsdSchemaCache As New XmlReaderSettings With {.ValidationType = ValidationType.Schema, .XmlResolver = Nothing}
         ' With Nothing, the namespace is taken from the schema's targetNamespace.
-        xsdSchemaCache.Add(Nothing, xsdFic)
+        xsdSchemaCache.Schemas.Add(Nothing, xsdFic)
+        ' With a handler attached, validation errors go to ValidationCallBack instead of
+        ' stopping the read with an exception. It must be set before the reader is created.
+        AddHandler xsdSchemaCache.ValidationEventHandler, New ValidationEventHandler(AddressOf Me.ValidationCallBack)
 
         'Create and set XML reader and validator
         Dim xmlLoader As XmlTextReader = New XmlTextReader(xmlFic)
-        Dim xmlValidator As XmlValidatingReader = New XmlValidatingReader(xmlLoader)
-
-        ' Must set this after setting schema
-        xmlValidator.Schemas.Add(xsdSchemaCache)
-        ' External resources referenced by the document are not resolved.
-        xmlValidator.XmlResolver = Nothing
+        Dim xmlValidator As XmlReader = XmlReader.Create(xmlLoader, xsdSchemaCache)
 
         'Prepare to load and validate xml
         Try
-            ' With a handler attached, validation errors go to ValidationCallBack instead of
-            ' stopping the read with an exception.
-            AddHandler xmlValidator.ValidationEventHandler, New ValidationEventHandler(AddressOf Me.ValidationCallBack)
-
             ReDim _XsdValErr(0)
             ReDim _Xml(100000)
             '///Obtem Linhas de Texto do Documento Verificando Erros
             While xmlValidator.Read() And _XsdValExe
-                _XsdValNli = xmlValidator.LineNumber - cntInv 'Obtem Número de Linha
+                _XsdValNli = xmlLoader.LineNumber - cntInv 'Obtem Número de Linha
                 ' Nodes on the same line append to one entry. Only the first node of a new line
                 ' sets the indent of 3 spaces per depth, e.g. depth 2 gives 6 spaces.
                 If Not _XsdValNli = nlb Then 'Caso Tenha Entrado Um Linha Válida
