@@ -24,6 +24,20 @@ Public Class XmlValFrmTests
     End Sub
 
     <Fact>
+    Public Sub Splash_FadesInWithTheVersion()
+        Dim s As New XmlOK_Splash
+        s.Show()
+        Assert.Equal("v1.0.0", s.Label2.Text)
+        Dim lim = Date.Now.AddMilliseconds(300)
+        Do While Date.Now < lim
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Assert.InRange(s.Opacity, 0.05, 0.9)
+        s.Close()
+    End Sub
+
+    <Fact>
     Public Sub Start_ShowsVersionAndLastXsd()
         XMLOK.My.Settings.Xsd = Data("stock.xsd")
         Dim f = Open()
