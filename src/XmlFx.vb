@@ -204,20 +204,21 @@ Public Class XmlFx
         'Load Schema
         ' External resources referenced by the document are not resolved.
         Dim xsdSchemaCache As New XmlReaderSettings With {.ValidationType = ValidationType.Schema, .XmlResolver = Nothing}
-        ' With Nothing, the namespace is taken from the schema's targetNamespace.
-        xsdSchemaCache.Schemas.Add(Nothing, xsdFic)
-        ' With a handler attached, validation errors go to ValidationCallBack instead of
-        ' stopping the read with an exception. It must be set before the reader is created.
-        AddHandler xsdSchemaCache.ValidationEventHandler, New ValidationEventHandler(AddressOf Me.ValidationCallBack)
 
         'Create and set XML reader and validator
         Dim xmlLoader As XmlTextReader = New XmlTextReader(xmlFic)
-        Dim xmlValidator As XmlReader = XmlReader.Create(xmlLoader, xsdSchemaCache)
+        Dim xmlValidator As XmlReader
 
         'Prepare to load and validate xml
         Try
             ReDim _XsdValErr(0)
             ReDim _Xml(100000)
+            ' With Nothing, the namespace is taken from the schema's targetNamespace.
+            xsdSchemaCache.Schemas.Add(Nothing, xsdFic)
+            ' With a handler attached, validation errors go to ValidationCallBack instead of
+            ' stopping the read with an exception. It must be set before the reader is created.
+            AddHandler xsdSchemaCache.ValidationEventHandler, New ValidationEventHandler(AddressOf Me.ValidationCallBack)
+            xmlValidator = XmlReader.Create(xmlLoader, xsdSchemaCache)
             '///Obtem Linhas de Texto do Documento Verificando Erros
             While xmlValidator.Read() And _XsdValExe
                 _XsdValNli = xmlLoader.LineNumber - cntInv 'Obtem Número de Linha
@@ -280,6 +281,9 @@ Public Class XmlFx
             End While
 
         Catch ex As Exception
+            ' A schema that doesn't load or an XML that is not well-formed ends the run as an error.
+            ReDim Preserve _XsdValErr(UBound(_XsdValErr) + 1)
+            _XsdValErr(UBound(_XsdValErr)) = Right("00000000" & (xmlLoader.LineNumber - cntInv), 8) & ": " & ex.Message
         Finally
             ' Trims unused slots so UBound(XmlLin) is the last line built.
             ReDim Preserve _Xml(nlb) 'e.g. Libertação de Memória no Final

@@ -65,6 +65,13 @@ Public Class XmlFxTests
         Assert.Equal("</Stock>", Vtx(fx, 15))
         Assert.Equal("", Vtx(fx, 0))
         Assert.Equal("", Vtx(fx, 16))
+
+        ' A file that is not well-formed stops the read with an error, not as valid.
+        Dim bad = Path.Combine(Path.GetTempPath(), "xmlok-broken.xml")
+        File.WriteAllText(bad, File.ReadAllText(Data("ok.xml")).Replace("</Item>", "</Itm>"))
+        Assert.Equal(1, fx.ExeVal(Data("stock.xsd"), bad))
+        Assert.Equal(1, Sit(fx, "NUM.ERR"))
+        Assert.StartsWith("00000006: ", Err(fx, 1))
     End Sub
 
     <Fact>
@@ -89,6 +96,11 @@ Public Class XmlFxTests
     <Fact>
     Public Sub XsdVal_Async_RunsToTheEndAndCanBeStopped()
         Dim fx As New XmlFx
+        ' A schema that doesn't load ends the run with an error, and the next run is accepted.
+        Assert.True(fx.XsdVal(Data("stock.xml"), Data("ok.xml"), True))
+        WaitEnd(fx)
+        Assert.Equal(1, Sit(fx, "NUM.ERR"))
+
         Assert.True(fx.XsdVal(Data("stock.xsd"), Data("stock.xml"), True))
         WaitEnd(fx)
         Assert.Equal(15L, Sit(fx, "NUM.LIN"))

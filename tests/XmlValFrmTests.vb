@@ -28,8 +28,8 @@ Public Class XmlValFrmTests
         Dim s As New XmlOK_Splash
         s.Show()
         Assert.Equal("v1.0.0", s.Label2.Text)
-        Dim lim = Date.Now.AddMilliseconds(300)
-        Do While Date.Now < lim
+        Dim lim = Date.Now.AddSeconds(5)
+        Do While s.Opacity < 0.05 And Date.Now < lim
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
