@@ -26,9 +26,9 @@ Public Class XmlOK_Splash
         If Opacity < 0.01 Then
             Timer1.Enabled = False
             Me.Hide()
-            Dim newUserLoginForm As New XmlValFrm
+            Dim valFrm As New XmlValFrm
             ' Modal. When the validation window closes, End terminates the application.
-            newUserLoginForm.ShowDialog(Me)
+            valFrm.ShowDialog(Me)
             End
         End If
 
