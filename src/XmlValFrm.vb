@@ -1,8 +1,5 @@
 Imports System
-Imports System.IO
-Imports System.Runtime.InteropServices
 Imports System.Collections.Generic
-Imports System.Xml
 Imports System.Diagnostics
 Imports System.Windows.Forms
 
@@ -44,11 +41,10 @@ Public Class XmlValFrm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Dim qsz As Size
-        qsz = My.Settings.MySize
+        Dim qsz As Size = My.Settings.MySize
         ' A zero width or height means no size was saved yet, so the designer size is kept.
-        If (qsz.Width <> 0 And My.Settings.MySize.Height <> 0) Then
-            Me.Size = My.Settings.MySize
+        If (qsz.Width <> 0 And qsz.Height <> 0) Then
+            Me.Size = qsz
         End If
 
     End Sub
@@ -103,9 +99,9 @@ Public Class XmlValFrm
         With ofDlg
             .Filter = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
 
-            If (My.Settings("Xml") <> "") Then
+            If My.Settings.Xml <> "" Then
                 .FileName = My.Settings.Xml
-                .InitialDirectory = System.IO.Path.GetDirectoryName(My.Settings("Xml"))
+                .InitialDirectory = System.IO.Path.GetDirectoryName(My.Settings.Xml)
             Else
                 .InitialDirectory = Application.StartupPath & "\Ficheiros\"
             End If
@@ -172,8 +168,8 @@ Public Class XmlValFrm
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Me.actId = Guid.NewGuid.ToString
         Dim actIdt = Me.actId
-        Dim lpCodOk = xmlFxOb.XsdValExe
-        Dim lpNumLin = xmlFxOb.XsdValNli
+        Dim valExe = xmlFxOb.XsdValExe
+        Dim valNli = xmlFxOb.XsdValNli
         Dim valErr = xmlFxOb.XsdValErr
         ' Errors are shown from index 1, so index 0 never shows and the upper bound is the error
         ' count.
@@ -181,7 +177,7 @@ Public Class XmlValFrm
         ' The last 0 makes zero show as "0". Larger numbers get group separators of the current
         ' culture, e.g. 1234567 as "1,234,567".
         Dim pf As String = "###,###,###,##0"
-        ssSup.Items(0).Text = "Linhas: " & Format(lpNumLin, pf)
+        ssSup.Items(0).Text = "Linhas: " & Format(valNli, pf)
         ssSup.Items(1).Text = "Erros: " & Format(pc, pf)
         ' Ver resultados
         Application.DoEvents()
@@ -199,7 +195,7 @@ Public Class XmlValFrm
             End If
         Next
         ' Terminado?
-        If Not lpCodOk Then
+        If Not valExe Then
             valCan = False
             Timer1.Enabled = False
             btValidar.Text = "Validar"
@@ -240,20 +236,20 @@ Public Class XmlValFrm
     Private Sub DataGridView1_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
         With DataGridView1
             Dim row As String
-            Dim maxlength As String = .RowCount.ToString()
-            Dim padChar As Int32 = maxlength.Length
+            Dim maxRow As String = .RowCount.ToString()
+            Dim padLen As Int32 = maxRow.Length
             ' Right-aligns the row number to the digits of the row count, e.g. 12345 rows shows
             ' row 7 as "    7".
-            row = Strings.Right(Space(padChar) & (e.RowIndex + 1).ToString(), padChar)
-            Dim sizeMax As SizeF = e.Graphics.MeasureString(maxlength.ToString(), .DefaultCellStyle.Font)
-            Dim size2 As SizeF = e.Graphics.MeasureString(row.ToString(), .DefaultCellStyle.Font)
+            row = Strings.Right(Space(padLen) & (e.RowIndex + 1).ToString(), padLen)
+            Dim sizeMax As SizeF = e.Graphics.MeasureString(maxRow, .DefaultCellStyle.Font)
+            Dim size2 As SizeF = e.Graphics.MeasureString(row, .DefaultCellStyle.Font)
             ' The header only grows, to fit the widest number plus 20 pixels.
             If .RowHeadersWidth < CInt(sizeMax.Width + 20) Then
                 .RowHeadersWidth = CInt(sizeMax.Width + 20)
             End If
             ' The text ends 15 pixels after the widest number, leaving a 5-pixel margin inside the
             ' header.
-            e.Graphics.DrawString(row.ToString(), .DefaultCellStyle.Font, _
+            e.Graphics.DrawString(row, .DefaultCellStyle.Font, _
             SystemBrushes.ControlText, e.RowBounds.Location.X + sizeMax.Width + 15 - size2.Width, _
             e.RowBounds.Location.Y + (e.RowBounds.Height - size2.Height) / 2.0F)
         End With
