@@ -1,7 +1,6 @@
 Imports System.Threading
 Imports System.Xml
 Imports System.Xml.Schema
-Imports System.IO
 
 ''' <summary>
 ''' Validates an XML file against an XSD. It keeps the document rebuilt one entry per line, 1-based,
@@ -238,24 +237,24 @@ Public Class XmlFx
                 'Constrói Valor da Linha
                 Select Case xmlValidator.NodeType
                     Case XmlNodeType.XmlDeclaration
-                        _Xml(nlb) &= "" & "<?xml " & xmlValidator.Value & "?>"
+                        _Xml(nlb) &= "<?xml " & xmlValidator.Value & "?>"
                     Case XmlNodeType.Element
                         ' flg: 1 inside Hash, 2 when its text spans lines, 0 after its end tag.
                         If Trim(UCase(xmlValidator.Name)) = "HASH" Then flg = 1
-                        _Xml(nlb) &= "" & "<" & xmlValidator.Name
+                        _Xml(nlb) &= "<" & xmlValidator.Name
                         If xmlValidator.HasAttributes Then
                             xmlValidator.MoveToFirstAttribute()
                             Do
-                              _Xml(nlb) &= "" & " " & xmlValidator.Name & "=" & """" & xmlValidator.Value & """"
+                              _Xml(nlb) &= " " & xmlValidator.Name & "=" & """" & xmlValidator.Value & """"
                               ' 56 is the length of the quoted prefix. Only files declaring this
                               ' namespace get the Hash line correction.
-                              If Left((xmlValidator.Name) & "=" & """" & xmlValidator.Value, 56) = "xmlns:schemaLocation=""urn:OECD:StandardAuditFile-Tax:PT_" Then
+                              If Left(xmlValidator.Name & "=" & """" & xmlValidator.Value, 56) = "xmlns:schemaLocation=""urn:OECD:StandardAuditFile-Tax:PT_" Then
                                   usaInv = True
                               End If
                             Loop While (xmlValidator.MoveToNextAttribute)
                             xmlValidator.MoveToElement()
                         End If
-                        _Xml(nlb) &= "" & ">"
+                        _Xml(nlb) &= ">"
                     Case XmlNodeType.EndElement
                         If usaInv Then
                             If Trim(UCase(xmlValidator.Name)) = "HASH" Then
@@ -269,11 +268,11 @@ Public Class XmlFx
                                 flg = 0
                             End If
                         End If
-                        _Xml(nlb) &= "" & "</" & xmlValidator.Name & ">"
+                        _Xml(nlb) &= "</" & xmlValidator.Name & ">"
 
                     Case XmlNodeType.Text
                         'Exception Handling
-                        _Xml(nlb) &= "" & xmlLoader.Value
+                        _Xml(nlb) &= xmlLoader.Value
                         If flg = 1 And InStr(xmlLoader.Value, vbLf) Then  'Mesmo Apenas Uma ("")
                             flg = 2
                         End If
@@ -347,13 +346,12 @@ Public Class XmlFx
 
     Private Sub EveExeOk_CntExe(ByVal cnt As Long, ByVal cne As Long, Optional ByVal frc As Integer = 0) 'cnt=Contador Evento cic=Contador Ciclos.
         'Envia Mensagem a Barra ou janela Associadas Através de Painel de Zoom
-        Dim nlb As Object, ok As Integer
+        Dim ok As Integer
 
         ok = EveNciOk(cnt, vopEveUsa, frc) 'True ou False
         If ok = 1 Then
             ' The second argument is the current error count.
-            nlb = UBound(_XsdValErr)
-            EveExe_CntExe(cnt, nlb)
+            EveExe_CntExe(cnt, UBound(_XsdValErr))
         End If
     End Sub
 
